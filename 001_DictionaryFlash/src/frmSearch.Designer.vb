@@ -27,6 +27,8 @@ Partial Class frmSearch
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.BtnNameSearch = New System.Windows.Forms.Button()
+        Me.btnClipBoard = New System.Windows.Forms.Button()
+        Me.btnShow = New System.Windows.Forms.Button()
         Me.BtnEgSearch = New System.Windows.Forms.Button()
         Me.btnOnTop = New System.Windows.Forms.Button()
         Me.BtnAdd = New System.Windows.Forms.Button()
@@ -63,6 +65,8 @@ Partial Class frmSearch
         '
         Me.SplitContainer1.Panel1.BackColor = System.Drawing.Color.Black
         Me.SplitContainer1.Panel1.Controls.Add(Me.BtnNameSearch)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.btnClipBoard)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.btnShow)
         Me.SplitContainer1.Panel1.Controls.Add(Me.BtnEgSearch)
         Me.SplitContainer1.Panel1.Controls.Add(Me.btnOnTop)
         Me.SplitContainer1.Panel1.Controls.Add(Me.BtnAdd)
@@ -79,6 +83,30 @@ Partial Class frmSearch
         Me.SplitContainer1.Size = New System.Drawing.Size(687, 300)
         Me.SplitContainer1.SplitterDistance = 445
         Me.SplitContainer1.TabIndex = 11
+        '
+        'btnClipBoard
+        '
+        Me.btnClipBoard.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnClipBoard.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnClipBoard.ForeColor = System.Drawing.Color.White
+        Me.btnClipBoard.Location = New System.Drawing.Point(386, 98)
+        Me.btnClipBoard.Name = "btnClipBoard"
+        Me.btnClipBoard.Size = New System.Drawing.Size(57, 46)
+        Me.btnClipBoard.TabIndex = 16
+        Me.btnClipBoard.Text = "Copy"
+        Me.btnClipBoard.UseVisualStyleBackColor = True
+        '
+        'btnShow
+        '
+        Me.btnShow.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnShow.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnShow.ForeColor = System.Drawing.Color.White
+        Me.btnShow.Location = New System.Drawing.Point(386, 144)
+        Me.btnShow.Name = "btnShow"
+        Me.btnShow.Size = New System.Drawing.Size(57, 46)
+        Me.btnShow.TabIndex = 17
+        Me.btnShow.Text = "Show"
+        Me.btnShow.UseVisualStyleBackColor = True
         '
         'BtnNameSearch
         '
@@ -232,6 +260,8 @@ Partial Class frmSearch
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents BtnNameSearch As System.Windows.Forms.Button
+    Friend WithEvents btnClipBoard As System.Windows.Forms.Button
+    Friend WithEvents btnShow As System.Windows.Forms.Button
     Friend WithEvents BtnEgSearch As System.Windows.Forms.Button
     Friend WithEvents btnOnTop As System.Windows.Forms.Button
     Friend WithEvents BtnAdd As System.Windows.Forms.Button

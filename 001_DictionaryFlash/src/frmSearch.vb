@@ -154,6 +154,7 @@ Public Class frmSearch
                     If Not (LstResults.Items.Contains(sLine)) Then LstResults.Items.Add(sLine)
                 End If
                 If hits = 1000 Then Return 1000
+                hits = hits + 1
             End If
         Loop
         Me.ResumeLayout()
@@ -413,6 +414,7 @@ Public Class frmSearch
                     If Not (LstResults.Items.Contains(nname)) Then LstResults.Items.Add(nname)
                 End If
                 If hits = 1000 Then Return 1000
+                hits = hits + 1
             End If
         Loop
         Me.ResumeLayout()
@@ -581,7 +583,7 @@ Public Class frmSearch
         Return kanji & " (" & kana & ") :: " & eng
     End Function
 
-    Private Sub btnClipBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClipBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClipBoard.Click
         Dim temp As String
         If LstResults.SelectedIndex < 0 Then Exit Sub
         If InStr(LstResults.SelectedItem.ToString, "#eg:", CompareMethod.Binary) > 0 Then
@@ -594,7 +596,7 @@ Public Class frmSearch
         lastclip = temp
     End Sub
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         Dim temp, ikanji, ikana As String
         If LstResults.SelectedIndex < 0 Then Exit Sub
         If InStr(LstResults.SelectedItem.ToString, "#eg:", CompareMethod.Binary) > 0 Then

@@ -20,7 +20,7 @@ Module mycode
     Public quizlength As Integer = 2
     Function engtrim(lin) As String
         Dim x As String
-        x = ncoregetitem(lin, "|", 0)
+        x = RalnoVelGetItem(lin, "|", 0)
         engtrim = Trim(x)
     End Function
 
@@ -86,7 +86,7 @@ Module mycode
         End If
 
         Dim fileWriter As New StreamWriter(WordFile & ".scores", False, System.Text.Encoding.Unicode)
-        For i = 1 To MaxData
+        For i = 0 To MaxData
             fileWriter.WriteLine(DataK(i) & "\" & DataScore(i) & "\" & DataEg(i) & "\" & DataEgCount(i))
         Next
         fileWriter.Close()
@@ -117,10 +117,10 @@ Module mycode
             ' Blank lines and lines starting with an apostrophe are skipped.
             If Len(tline) > 0 And leftstr(tline, 1) <> "'" Then
                 Dim tk, th, teng As String
-                tk = Trim(ncoregetitem(tline, "(", 0))
+                tk = Trim(RalnoVelGetItem(tline, "(", 0))
                 th = Trim(ncoregetbetween(tline, "(", ")"))
 
-                teng = Trim(ncoregetitem(tline, ":", 2)) & Trim(ncoregetitem(tline, ":", 3))
+                teng = Trim(RalnoVelGetItem(tline, ":", 2)) & Trim(RalnoVelGetItem(tline, ":", 3))
                 ' With no colon on the line, the meaning is read from the following line.
                 If InStr(tline, ":") = 0 Then
                     tline = fileReader.ReadLine()
@@ -129,7 +129,7 @@ Module mycode
                 Dim isok As Boolean = True
                 ' An entry with the same kanji and kana is not added again. With downgrade, its
                 ' score drops by 5 instead.
-                For q = 1 To MaxData
+                For q = 0 To MaxData
                     If DataK(q) = tk And DataH(q) = th Then
                         isok = False
                         If downgrade Then
@@ -177,12 +177,12 @@ Module mycode
                 Else
                     ' Score lines are kanji\score\example\count. Matching is by kanji alone, so
                     ' every entry sharing that kanji gets the same values.
-                    Dim rtk As String = ncoregetitem(tline2, "\", 0)
+                    Dim rtk As String = RalnoVelGetItem(tline2, "\", 0)
                     For i = 0 To MaxData
                         If Trim(DataK(i)) = Trim(rtk) Then
-                            DataScore(i) = Val(ncoregetitem(tline2, "\", 1))
-                            DataEg(i) = leftstr(ncoregetitem(ncoregetitem(tline2, "\", 2), Chr(9), 0), 60)
-                            DataEgCount(i) = Val(ncoregetitem(tline2, "\", 3))
+                            DataScore(i) = Val(RalnoVelGetItem(tline2, "\", 1))
+                            DataEg(i) = leftstr(RalnoVelGetItem(RalnoVelGetItem(tline2, "\", 2), Chr(9), 0), 60)
+                            DataEgCount(i) = Val(RalnoVelGetItem(tline2, "\", 3))
                             ' Stored scores below -20 are raised to -20.
                             If DataScore(i) < -20 Then
                                 DataScore(i) = -20
@@ -255,7 +255,7 @@ Module mycode
     Function addword(ByVal kanji As String, ByVal kana As String, ByVal eng As String, ByVal thread1 As Thread, ByVal lin As String)
 
         Dim newword As Boolean = True
-        For i = 1 To MaxData
+        For i = 0 To MaxData
             If DataK(i) = kanji And DataH(i) = kana Then
                 DataScore(i) = DataScore(i) - 5
                 ' A word entered again is treated as weak, so its score drops by 5 and is never
@@ -316,7 +316,7 @@ Module mycode
             ' Only the line is lowercased, so a find string with capitals will not match. Exact
             ' mode tests only the most recent "A:" line.
             If (InStr(LCase(tline), find) > 0 And onlyexact = False) Or (InStr(LCase(lasta), find) > 0 And onlyexact = True) Then
-                lasta = ncoregetitem(Replace(Replace(lasta, "A:", "eg:"), "\", ""), "#", 0)
+                lasta = RalnoVelGetItem(Replace(Replace(lasta, "A:", "eg:"), "\", ""), "#", 0)
                 If retlin = "" Then retlin = lasta
                 found = found + 1
 
