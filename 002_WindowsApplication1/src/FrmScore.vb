@@ -27,7 +27,7 @@ Public Class FrmScore
 
         Dim datalist(40) As Integer
 
-        For i = 1 To MaxData
+        For i = 0 To MaxData
 
             ' Scores are shifted by 20 and clamped, so bucket 0 holds -20 and below and bucket 40
             ' holds 20 and above. A score of 3 lands in bucket 23.
@@ -61,13 +61,13 @@ Public Class FrmScore
 
         Dim str As String = ""
 
-        str = "Wordlist size " & MaxData & Chr(13) & Chr(10)
-        If MaxData > 0 Then
-            str += "Ok " & CInt(ok * 100 / MaxData) & "%" & Chr(13) & Chr(10)
-            str += "Learning " & CInt(neg * 100 / MaxData) & "%" & Chr(13) & Chr(10)
+        str = "Wordlist size " & MaxData + 1 & Chr(13) & Chr(10)
+        If MaxData >= 0 Then
+            str += "Ok " & CInt(ok * 100 / (MaxData + 1)) & "%" & Chr(13) & Chr(10)
+            str += "Learning " & CInt(neg * 100 / (MaxData + 1)) & "%" & Chr(13) & Chr(10)
             str += Chr(13) & Chr(10)
 
-            str += "Average Score " & sum / MaxData & Chr(13) & Chr(10)
+            str += "Average Score " & sum / (MaxData + 1) & Chr(13) & Chr(10)
         End If
         str += Chr(13) & Chr(10)
 

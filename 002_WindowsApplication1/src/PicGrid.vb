@@ -183,7 +183,9 @@ Public Class PicGrid
         dev = Me.PictureBox1.CreateGraphics()
 
         ' A blank canvas that tiles are painted onto. mypic keeps the decoded source image.
-        mybmp = New Bitmap(mypic.Width, mypic.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+        ' 32bppRgb is black like 24bppRgb, and Mono's libgdiplus draws it, which it does not do
+        ' for a 24bppRgb bitmap.
+        mybmp = New Bitmap(mypic.Width, mypic.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
 
         ' Each tile is a quarter of the width and height. With a 1000x750 image, bsx is 250 and
         ' bsy is 188.

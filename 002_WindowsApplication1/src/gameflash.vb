@@ -152,13 +152,13 @@ Module gameflash
             Case Else
                 For looped = 1 To 4
                     Dim Question As New Question(25, -1)
-                    ' Setting the counter past 4 ends the loop after this round; the question is
-                    ' still shown once.
-                    If Question.Terminate Then looped = 999
                     Question.ShowDialog()
+                    ' A round left unfinished keeps Terminate True. Setting the counter past 4
+                    ' then ends the loop after this round's score window.
+                    If Question.Terminate Then looped = 999
                     Question.Dispose()
                     Dim FrmScore As New FrmScore
-                    FrmScore.Show()
+                    FrmScore.ShowDialog()
                     FrmScore.Dispose()
                 Next
 
@@ -201,7 +201,7 @@ Module gameflash
             Rename(wordfile + ".scores", wordfile + ".scores.bak")
         End If
         Dim sw As New IO.StreamWriter(wordfile + ".scores", False, System.Text.Encoding.Unicode)
-        For scorei As Integer = 1 To MaxData
+        For scorei As Integer = 0 To MaxData
             ' Fields are separated by backslashes, which is why findeg strips backslashes from
             ' examples before storing them.
             sw.WriteLine(DataK(scorei) + "\" + DataScore(scorei) + "\" + DataEg(scorei) + "\" & DataEgCount(scorei))
@@ -234,7 +234,7 @@ Module gameflash
                     retesteng = Trim(Replace(Replace(retestkline, "Meaning:", ""), ":", ""))
                 End If
                 Dim newquestion As Boolean = True
-                For myd = 1 To MaxData
+                For myd = 0 To MaxData
                     ' An entry counts as a duplicate when both word and reading match; downgrade
                     ' then takes 5 off its score.
                     If DataK(myd) = retestKanji And DataH(myd) = retestHanzi Then
