@@ -43,5 +43,6 @@ Public MustInherit Class Fixture
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
+        EndTicks()
     End Sub
 End Class

@@ -69,10 +69,28 @@ Friend Module Ui
     Sub OnTick(ByVal [step] As Func(Of Boolean))
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               AnswerBoxes()
-                               If [step]() Then t.Dispose()
+                               Try
+                                   AnswerBoxes()
+                                   If [step]() Then t.Dispose()
+                               Catch ex As Exception
+                                   TickError = ex
+                                   t.Dispose()
+                               End Try
                            End Sub
+        Ticks.Add(t)
         t.Start()
+    End Sub
+
+    Public Ticks As New List(Of Timer)
+    Public TickError As Exception
+
+    ''' <summary>Stops the timers that OnTick started and throws what a step threw.</summary>
+    Sub EndTicks()
+        Ticks.ForEach(Sub(t) t.Dispose())
+        Ticks.Clear()
+        Dim ex As Exception = TickError
+        TickError = Nothing
+        If ex IsNot Nothing Then Throw ex
     End Sub
 
     ''' <summary>Runs the message loop until done holds or the seconds pass, and returns done.</summary>
