@@ -40,9 +40,6 @@ Public MustInherit Class Fixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Pump(Function() threadans = -1, 5)
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        EndTicks()
+        EndTest()
     End Sub
 End Class

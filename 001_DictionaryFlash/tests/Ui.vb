@@ -84,8 +84,13 @@ Friend Module Ui
     Public Ticks As New List(Of Timer)
     Public TickError As Exception
 
-    ''' <summary>Stops the timers that OnTick started and throws what a step threw.</summary>
-    Sub EndTicks()
+    ''' <summary>
+    ''' Closes every window, stops the timers that OnTick started and throws what a step threw.
+    ''' </summary>
+    Sub EndTest()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
         Ticks.ForEach(Sub(t) t.Dispose())
         Ticks.Clear()
         Dim ex As Exception = TickError

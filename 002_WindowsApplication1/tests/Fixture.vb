@@ -29,9 +29,6 @@ Public MustInherit Class Fixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        EndTicks()
+        EndTest()
     End Sub
 End Class
