@@ -37,6 +37,7 @@ Public Class RuleTests
             Answer(q)
         Loop
         Dim wrong As Control = Choices(q).First(Function(b) b.Text <> Field(q, "answer"))
+        Dim answered As Integer = questions
         q.LblTime.Text = "20"
         Click(wrong)
         Assert.Equal("10", q.LblTime.Text)
@@ -44,7 +45,7 @@ Public Class RuleTests
         Click(wrong)
         Assert.Equal("0", q.LblTime.Text)
         Assert.All(Choices(q), Sub(b) Assert.Equal(If(b.Text = Field(q, "answer"), Color.LightGreen, Color.Red), b.BackColor))
-        Assert.Equal(0, questions)
+        Assert.Equal(answered, questions)
     End Sub
 
     <Fact>
