@@ -36,9 +36,12 @@ Friend Module Ui
         Return IO.File.ReadAllLines(name, Text.Encoding.Unicode)
     End Function
 
-    ''' <summary>Raises the control's Click event, as a click of the mouse does.</summary>
-    Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", Hidden).Invoke(c, {EventArgs.Empty})
+    ''' <summary>
+    ''' Raises the control's Click event, as a click of the mouse does, or another event that raiser
+    ''' names, such as OnDoubleClick.
+    ''' </summary>
+    Sub Click(ByVal c As Control, Optional ByVal raiser As String = "OnClick")
+        GetType(Control).GetMethod(raiser, Hidden).Invoke(c, {EventArgs.Empty})
     End Sub
 
     Function Field(ByVal o As Object, ByVal name As String) As Object

@@ -99,7 +99,7 @@ Public Class JobTests
         Assert.Equal(Enumerable.Repeat(CByte(&HC0), 10).Concat(jpg.Select(Function(x) CByte(x Xor 255))), IO.File.ReadAllBytes("mouseflashimages/pic.px0"))
         Assert.Equal("Click To Start!", pic.Text)
         Assert.Equal(Color.Black.ToArgb(), CType(pic.PictureBox1.Image, Bitmap).GetPixel(0, 0).ToArgb())
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic.PictureBox1, {EventArgs.Empty})
+        Click(pic.PictureBox1, "OnDoubleClick")
         ' The first tile's two questions are answered; leaving the next tile's quiz closes the window.
         Assert.True(Pump(Function() pic.IsDisposed))
         ' The closing tick turns the timer on again as it ends; main would end the program here.
@@ -114,7 +114,7 @@ Public Class JobTests
         Dim r As New RifleRange
         r.Show()
         Dim targets As Button() = {r.Target1, r.Target2, r.Target3, r.Target4}
-        Dim clue As Func(Of Integer) = Function() Array.FindIndex(DataH, Function(h) h & " : " & DataE(Array.IndexOf(DataH, h)) = r.LblClue.Text)
+        Dim clue As Func(Of Integer) = Function() Enumerable.Range(0, MaxData + 1).First(Function(i) DataH(i) & " : " & DataE(i) = r.LblClue.Text)
         Dim w As Integer = clue()
         Click(targets.First(Function(t) t.Text = DataK(w)))
         Assert.Equal(1, CInt(DataScore(w)))
