@@ -141,12 +141,12 @@ Module RalnoVelGetItemModule
     End Function
 
     ''' <summary>
-    ''' Both markers are searched from the start of lin, and the result is "" when either is absent.
-    ''' "[x]" with "[" and "]" gives "x".
+    ''' The right marker is searched after the left one, and the result is "" when either is
+    ''' absent. "[x]" with "[" and "]" gives "x".
     ''' </summary>
     Function ncoregetbetween(ByVal lin As String, ByVal lf As String, ByVal rt As String) As String
         Dim en As Integer = InStr(lin, lf) + Len(lf)
-        Dim st As Integer = InStr(lin, rt)
+        Dim st As Integer = InStr(en, lin, rt)
         If InStr(lin, lf) = 0 Or st = 0 Then Return ""
         Return Mid$(lin, en, st - en)
     End Function

@@ -61,6 +61,7 @@ Module RalnovelGetIniValuemodule
                 sw = New StreamWriter(SetpathString & ".tmp", False)
             Catch ex As Exception
                 Logfile.RalnoVelLogfileMessage("IniValue Could not open ini file for writing -" & filen & "," & ex.Message, 10)
+                sr.Close()
                 Exit Sub
             End Try
             Try
@@ -256,9 +257,9 @@ Module RalnovelGetIniValuemodule
     End Function
 
     ''' <summary>
-    ''' Works on one-line pair lists such as "Name=Bob;Age=3". For var "age", the lowered copy
-    ''' "name;bob;age;3" puts the key at item 2. Item 3 of the original then gives "3" with its case
-    ''' kept.
+    ''' Works on one-line pair lists such as "Name=Bob;Age=3". For var "age", the separators before
+    ''' ";age=" in ";name=bob;age=3", two ";" and one "=", put the key at item 2 of "name;bob;age;3".
+    ''' Item 3 then gives "3" with its case kept, even where an earlier value reads "age".
     ''' </summary>
     Function getinistring(ByVal lin2 As String, ByVal var As String, Optional ByVal defaultval As String = "") As String
         Dim lin As String = lin2
@@ -268,7 +269,7 @@ Module RalnovelGetIniValuemodule
             Return defaultval
         Else
             lin = Replace(lin, "=", ";")
-            Dim pos As Integer = RalnovelGetItemPos(LCase$(lin), LCase$(var), ";")
+            Dim pos As Integer = RalnovelCountItems(Left(";" & lin, InStr(";" & LCase$(lin2), ";" & LCase$(var) & "=")), ";") - 1
             Return RalnoVelGetItem(lin, ";", pos + 1)
         End If
 

@@ -47,7 +47,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
-        mystr = TxtSearchFor.Text
+        mystr = LCase(TxtSearchFor.Text)
         Dim k1 As Boolean
         Dim sub0, sub1, sub2 As String
         hits = 0
@@ -99,6 +99,7 @@ Public Class frmSearch
                 hits = hits + 1
             End If
         Loop
+        objReader.Close()
         Me.ResumeLayout()
         Return hits
     End Function
@@ -111,7 +112,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
-        mystr = TxtSearchFor.Text
+        mystr = LCase(TxtSearchFor.Text)
         Dim k1 As Boolean
         Dim sub0, sub1, sub2 As String
         sub0 = ""
@@ -157,6 +158,7 @@ Public Class frmSearch
                 hits = hits + 1
             End If
         Loop
+        objReader.Close()
         Me.ResumeLayout()
         Return hits
     End Function
@@ -168,7 +170,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
-        mystr = TxtSearchFor.Text
+        mystr = LCase(TxtSearchFor.Text)
         Dim k1 As Boolean
         Dim temp, sub0, sub1, sub2 As String
         sub0 = ""
@@ -221,6 +223,7 @@ Public Class frmSearch
                 hits = hits + 1
             End If
         Loop
+        objReader.Close()
         Me.ResumeLayout()
         Return hits
     End Function
@@ -237,7 +240,7 @@ Public Class frmSearch
             ExampleE(a) = ""
             ExampleJ(a) = ""
         Next
-        mystr = searchfor
+        mystr = LCase(searchfor)
         Dim hits As Integer
         Dim array3(3) As String
         Dim temp As String
@@ -264,19 +267,20 @@ Public Class frmSearch
                     If cj = ExampleJ(a) Then hitcode = -10
                     If hitcode = -1 And (ExampleJ(a) = "" Or Len(ExampleJ(a)) > Len(cj)) Then hitcode = a
                 Next
-                ' Only the displaced sentence moves down one slot. A sentence in slot 30 is simply
-                ' replaced.
+                ' The sentences from the displaced one on move down one slot, and the one in slot
+                ' 30 drops out.
                 If hitcode >= 0 Then
-                    If ExampleJ(hitcode) <> "" And hitcode < 30 Then
-                        ExampleJ(hitcode + 1) = ExampleJ(hitcode)
-                        ExampleE(hitcode + 1) = ExampleE(hitcode)
-                    End If
+                    For a As Integer = 30 To hitcode + 1 Step -1
+                        ExampleJ(a) = ExampleJ(a - 1)
+                        ExampleE(a) = ExampleE(a - 1)
+                    Next
                     ExampleJ(hitcode) = RalnoVelGetItem(temp, vbTab, 0)
                     ExampleE(hitcode) = RalnoVelGetItem(temp, vbTab, 1)
                 End If
-                If hits = 1000 Then exampledone = True : Exit Sub
+                If hits = 1000 Then objReader.Close() : exampledone = True : Exit Sub
             End If
         Loop
+        objReader.Close()
         exampledone = True
     End Sub
     Sub ksearch2()
@@ -295,7 +299,7 @@ Public Class frmSearch
             KanjiN(a) = ""
         Next
         If TxtSearchFor.Text = "" Then Exit Sub
-        If Not System.IO.File.Exists("kanjidic") Then Exit Sub
+        If Not System.IO.File.Exists("kanjidic") Then kanjidone = True : Exit Sub
         mystr = TxtSearchFor.Text
         hits = 0
         Dim array3(3) As String
@@ -357,6 +361,7 @@ Public Class frmSearch
                 End If
             Next
         Loop
+        objReader.Close()
         kanjidone = True
     End Sub
     Function ksearch(ByVal filen As String) As Integer
@@ -365,7 +370,7 @@ Public Class frmSearch
         If mylanguage = 3 Then Exit Function
         If TxtSearchFor.Text = "" Then Exit Function
         If Not System.IO.File.Exists(filen) Then Exit Function
-        mystr = TxtSearchFor.Text
+        mystr = LCase(TxtSearchFor.Text)
         hits = 0
         Dim array3(3) As String
         Me.SuspendLayout()
@@ -417,6 +422,7 @@ Public Class frmSearch
                 hits = hits + 1
             End If
         Loop
+        objReader.Close()
         Me.ResumeLayout()
         Return hits
     End Function

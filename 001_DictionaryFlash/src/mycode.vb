@@ -10,6 +10,8 @@ Module mycode
     Public DataEgCount(16384) As Integer
     Public DataScore(16384) As String
     Public WordFile As String
+    ' The encoding loadFile read the word file in, which new words are appended in.
+    Public WordEncoding As System.Text.Encoding = System.Text.Encoding.Unicode
     Public Score As Integer = 0
     Public questions As Integer = 0
     Public qformx As Integer = -1
@@ -147,14 +149,15 @@ Module mycode
 
                     If import Then
                         Dim file As StreamWriter
-                        Dim curline As String = tk & " (" & Trim(th) & ") : " & Trim(teng)
-                        file = New StreamWriter(WordFile, True, System.Text.Encoding.Unicode)
+                        Dim curline As String = tk & " (" & Trim(th) & ") :: " & Trim(teng)
+                        file = New StreamWriter(WordFile, True, WordEncoding)
                         file.WriteLine(curline)
                         file.Close()
                     End If
                 End If
             End If
         End While
+        If filen = WordFile Then WordEncoding = fileReader.CurrentEncoding
         fileReader.Close()
         Dim scorefile As String = filen & ".scores"
 
@@ -275,7 +278,7 @@ Module mycode
             Dim file As StreamWriter
 
 
-            file = New StreamWriter(WordFile, True, System.Text.Encoding.Unicode)
+            file = New StreamWriter(WordFile, True, WordEncoding)
 
             ' Write the text to the file, including the carriage return.
             file.WriteLine(lin)
@@ -313,9 +316,9 @@ Module mycode
                 lasta = tline
             End If
 
-            ' Only the line is lowercased, so a find string with capitals will not match. Exact
-            ' mode tests only the most recent "A:" line.
-            If (InStr(LCase(tline), find) > 0 And onlyexact = False) Or (InStr(LCase(lasta), find) > 0 And onlyexact = True) Then
+            ' Both the line and find are lowercased. Exact mode tests only the most recent "A:"
+            ' line.
+            If (InStr(LCase(tline), LCase(find)) > 0 And onlyexact = False) Or (InStr(LCase(lasta), LCase(find)) > 0 And onlyexact = True) Then
                 lasta = RalnoVelGetItem(Replace(Replace(lasta, "A:", "eg:"), "\", ""), "#", 0)
                 If retlin = "" Then retlin = lasta
                 found = found + 1
@@ -324,7 +327,7 @@ Module mycode
                 ' match is returned. For example, findnum = 3 with 2 matches returns match 1.
                 If findnum = found Then
                     fileReader.Close()
-                    Return retlin
+                    Return lasta
                 End If
             End If
 

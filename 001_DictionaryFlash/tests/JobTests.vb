@@ -39,9 +39,7 @@ Public Class JobTests
         Assert.Contains(r, Function(x) x.StartsWith("猫 [ビョウ ねこ] / (Kanji) cat ~"))
         Assert.Equal(4, r.Length)
 
-        ' More than ten hits in edict_sub leave edict and kanjidic out. The searches leave their readers
-        ' to the garbage collector, which must close them before the file is written again.
-        GC.Collect() : GC.WaitForPendingFinalizers()
+        ' More than ten hits in edict_sub leave edict and kanjidic out.
         WriteEuc("edict_sub", Enumerable.Range(1, 11).Select(Function(i) "犬" & i & " [いぬ] /(n) dog " & i & "/").ToArray())
         f.TxtSearchFor.Text = "いぬ"
         Click(f.BtnSmartSearch)
@@ -50,6 +48,11 @@ Public Class JobTests
         f.TxtSearchFor.Text = "zzz"
         Click(f.BtnSmartSearch)
         Assert.Equal({"No results"}, Rows(f))
+
+        ' Typed capitals match the lowercased lines.
+        f.TxtSearchFor.Text = "Cat"
+        Click(f.BtnSmartSearch)
+        Assert.Contains("** 猫 [ねこ] /(n) (1) cat/(2) shamisen/(P)/", Rows(f))
     End Sub
 
     <Fact>
@@ -101,6 +104,13 @@ Public Class JobTests
             Assert.Equal(Color.Red, f.RtbAdvancedResults.SelectionColor)
             f.Dispose()
         Next
+
+        ' Without kanjidic the examples still show.
+        IO.File.Delete("kanjidic")
+        Dim g As frmSearch = OpenSearch("ねこ")
+        Click(g.BtnFullSearch)
+        SelectRow(g, "** 猫")
+        Assert.True(Pump(Function() g.RtbAdvancedResults.Text.Contains("I like cats.")))
     End Sub
 
     <Fact>
@@ -126,6 +136,15 @@ Public Class JobTests
         Assert.Equal({"Already in wordlist!"}, Boxes)
         Assert.Equal(-5, CInt(DataScore(0)))
         Assert.Equal(3, ReadList("list.txt").Length)
+
+        ' A word list saved as UTF-8 gets its new words in UTF-8.
+        IO.File.WriteAllLines("utf8.txt", {"猫 (ねこ) :: cat"})
+        WordFile = "" : MaxData = -1
+        loadFile("utf8.txt")
+        SelectRow(f, "子猫")
+        Click(f.BtnAdd)
+        Click(OpenForm(Of frmNewWord)().BtnSave)
+        Assert.Equal({"猫 (ねこ) :: cat", "子猫 (こねこ) :: kitten"}, IO.File.ReadAllLines("utf8.txt"))
     End Sub
 
     <Fact>

@@ -22,6 +22,26 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub WordListsTakeTheReadingAfterTheWordAndImportedWordsInTheirOwnForm()
+        IO.File.WriteAllLines("list.txt", {"1) 猫 (ねこ) :: cat"})
+        WriteList("more.txt", "犬 (いぬ) :: dog")
+        loadFile("list.txt")
+        Assert.Equal("ねこ", DataH(0))
+        loadFile("more.txt", False, True)
+        Assert.Equal("犬 (いぬ) :: dog", IO.File.ReadAllLines("list.txt").Last())
+        WordFile = "" : MaxData = -1
+        loadFile("list.txt")
+        Assert.Equal("dog", DataE(1))
+    End Sub
+
+    <Fact>
+    Public Sub ExampleLookupTakesTheMatchAskedForAndIgnoresCase()
+        WriteEuc("examples", "A: 猫です。" & vbTab & "A cat.#ID=1", "A: 子猫です。" & vbTab & "A kitten.#ID=2", "A: Ｔシャツを着る。" & vbTab & "I wear a T-shirt.#ID=3")
+        Assert.Equal("eg: 子猫です。" & vbTab & "A kitten.", GetExample("猫", 2))
+        Assert.Equal("eg: Ｔシャツを着る。" & vbTab & "I wear a T-shirt.", GetExample("Ｔシャツ"))
+    End Sub
+
+    <Fact>
     Public Sub SettingsFileKeepsCommentsAndDropsAKeySetEmpty()
         IO.File.WriteAllLines("MouseFlash.ini", {"// Language=9", "language = 2", "nothreads=1"})
         Assert.Equal("2", RalnovelGetIniValue("MouseFlash.ini", "Language", "1"))
