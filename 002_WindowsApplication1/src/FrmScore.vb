@@ -12,8 +12,8 @@ Public Class FrmScore
         answers = ""
         Label1.Text = "Questions:" & questions & Chr(13) & Chr(10)
         ' Each question is worth 25 points. For example, 60 of 3*25 = 75 shows 80%, and Int
-        ' truncates any fraction.
-        Label1.Text = Label1.Text & "Score:" & Score & " of " & questions * 25 & " " & Int(Score / (questions * 25) * 100) & "%" & Chr(13) & Chr(10)
+        ' truncates any fraction. A round with no answers shows 0%.
+        Label1.Text = Label1.Text & "Score:" & Score & " of " & questions * 25 & " " & Int(Score / Max(questions * 25, 1) * 100) & "%" & Chr(13) & Chr(10)
 
         Dim i, count, neg, ok, learn As Integer
         Dim sum As Single

@@ -69,7 +69,7 @@ Public Class PicGrid
                 b = b Xor 255
                 bw.Write(b)
             End While
-        Catch ex As Exception
+        Catch ex As EndOfStreamException
         End Try
         br.Close()
         bw.Close()
@@ -99,7 +99,7 @@ Public Class PicGrid
                 b = b Xor 255
                 bw.Write(b)
             End While
-        Catch ex As Exception
+        Catch ex As EndOfStreamException
         End Try
         br.Close()
         bw.Close()
@@ -143,6 +143,8 @@ Public Class PicGrid
             g = Dir()
         Next lnt
 
+        ' With no picture in the folder the window closes.
+        If g = "" Then Me.Close() : Exit Sub
         Dim mypicfile As String = g
         filename = mypicfile
 
@@ -177,6 +179,7 @@ Public Class PicGrid
         Catch ex As Exception
         End Try
         br.Close()
+        ms.Position = 0
         mypic = Image.FromStream(ms)
         ms.Close()
         Dim dev As Graphics
@@ -199,6 +202,7 @@ Public Class PicGrid
 
         Me.Width = PictureBox1.Width + 32
         Me.Height = PictureBox1.Height + 32
+        dev.Dispose()
 
     End Sub
 

@@ -34,15 +34,17 @@ Public Class Question
             Me.Width = 294
             Me.Height = 235
         End If
+        ' 16 and 32 buttons add two seconds to the time newword set, which keeps the 5 seconds of
+        ' a marked example.
         If questionbuttons = 16 Then
             Me.Width = 294
             Me.Height = 351
-            LblTime.Text = 27
+            LblTime.Text = Val(LblTime.Text) + 2
         End If
         If questionbuttons = 32 Then
             Me.Width = 589
             Me.Height = 351
-            LblTime.Text = 27
+            LblTime.Text = Val(LblTime.Text) + 2
         End If
         ' Above 20, the time gets one extra second per point: a score of 25 turns 27 into 32.
         If gameflash.DataScore(answernum) > 20 Then
@@ -164,7 +166,7 @@ Public Class Question
                 answernum = it
             End If ' REAL END OF FLIP FLOP FOR 50% MIXING
 
-            If answernum <= 0 Then
+            If answernum < 0 Then
                 answernum = Int(Rnd() * (MaxData + 1))
             End If
 
@@ -327,6 +329,7 @@ Public Class Question
             If myquestions = 0 Then
                 Terminate = False
                 Me.Close()
+                Exit Sub
             End If
             newword()
         Else

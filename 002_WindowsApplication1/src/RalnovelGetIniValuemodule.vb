@@ -67,6 +67,7 @@ Module RalnovelGetIniValuemodule
 
             Catch ex As Exception
                 RalnoVelLogfile.Logfile.RalnoVelLogfileMessage("IniValue Could not open ini file for writing -" & filen & "," & ex.Message, 10)
+                tmpfile.Close()
                 Exit Sub
             End Try
 
@@ -304,10 +305,11 @@ Module RalnovelGetIniValuemodule
         End If
 
         ' With "=" turned into ";", "a=1;b=2" becomes "a;1;b;2", so each value is the item right
-        ' after its key.
+        ' after its key. The key's item number is the count of separators before ";b=" in
+        ' ";a=1;b=2", so a value that reads like the key is never taken for it.
         lin = Replace(lin, "=", ";")
 
-        po = RalnoVelGetItemModule.RalnovelGetItemPos(LCase(lin), LCase(var), ";")
+        po = RalnoVelGetItemModule.RalnovelCountItems(Left(";" & lin, InStr(";" & LCase(lin2), ";" & LCase(var) & "=")), ";") - 1
         var2 = RalnoVelGetItemModule.RalnoVelGetItem(lin, ";", po + 1)
 
         Return var2

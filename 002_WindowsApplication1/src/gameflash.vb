@@ -15,6 +15,8 @@ Module gameflash
     Public Score As Integer = 0
     Public questions As Integer = 0
     Public wordfile As String
+    ' The encoding loadFile read the word file in, which imported words are appended in.
+    Public WordEncoding As System.Text.Encoding = System.Text.Encoding.Unicode
     Public qformx As Integer = -1
     Public threadans As Integer = -1
     Public qformy As Integer = -1
@@ -43,8 +45,8 @@ Module gameflash
             Dim lin As String = sw4.ReadLine()
             If leftstr(lin, 2) = "A:" Then line = lin
             ' Without onlyexact any line may match, but the text returned is always the most
-            ' recent "A:" line. Only the file line is lowercased, not find.
-            If (InStr(LCase(lin), find) > 0 And Not onlyexact) Or (InStr(LCase(line), find) > 0 And onlyexact) Then
+            ' recent "A:" line. Both the file line and find are lowercased.
+            If (InStr(LCase(lin), LCase(find)) > 0 And Not onlyexact) Or (InStr(LCase(line), LCase(find)) > 0 And onlyexact) Then
                 line = RalnoVelGetItemModule.RalnoVelGetItem(Replace(Replace(line, "A:", "eg:"), "\", ""), "#", 0)
                 If newexample = "" Then
                     newexample = line
@@ -250,14 +252,15 @@ Module gameflash
                     DataH(MaxData) = retestHanzi
                     DataE(MaxData) = leftstr(retesteng, 60)
                     If import = True Then
-                        Dim WriteTo As New IO.StreamWriter(wordfile, True, System.Text.Encoding.Unicode)
-                        Dim wfline As String = retestKanji + " (" + Trim(retestHanzi) + ")" + " : " + Trim(retesteng)
+                        Dim WriteTo As New IO.StreamWriter(wordfile, True, WordEncoding)
+                        Dim wfline As String = retestKanji + " (" + Trim(retestHanzi) + ")" + " :: " + Trim(retesteng)
                         WriteTo.WriteLine(wfline)
                         WriteTo.Close()
                     End If
                 End If
             End If
         Loop
+        If filen = wordfile Then WordEncoding = sw.CurrentEncoding
         sw.Close()
         Dim openfile = filen + ".scores"
         ' A .bak only survives when savescores stopped before deleting it, so it takes precedence

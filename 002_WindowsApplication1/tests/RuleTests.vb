@@ -30,6 +30,39 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub QuestionsScoreTheWordTheyAskAndAMarkedExampleKeepsItsFiveSeconds()
+        loadFile("list.txt")
+        ' Every clue stands in its word's example, and each word's score gives 16 buttons.
+        For i As Integer = 0 To MaxData
+            DataEg(i) = DataK(i) & DataH(i) & DataE(i)
+        Next
+        Dim q As New Question()
+        Dim marked As Integer = 0
+        For i As Integer = 1 To 100
+            For w As Integer = 0 To MaxData
+                DataScore(w) = 8
+            Next
+            If i = 1 Then q.Show() Else Answer(q)
+            Dim n As Integer = Field(q, "answernum")
+            Assert.Equal(Field(q, "answer"), {DataK(n), DataH(n), DataE(n)}(Field(q, "anstype") - 1))
+            If q.LblQuestion.Text.Contains("<<") Then marked += 1
+            Assert.Equal(If(q.LblQuestion.Text.Contains("<<"), "32", "27"), q.LblTime.Text)
+        Next
+        Assert.NotEqual(0, marked)
+        q.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ImportedWordsReadBackWithTheirMeaning()
+        WriteList("more.txt", "魚 (さかな) :: fish")
+        loadFile("list.txt")
+        loadFile("more.txt", False, True)
+        wordfile = "" : MaxData = -1
+        loadFile("list.txt")
+        Assert.Equal("fish", DataE(6))
+    End Sub
+
+    <Fact>
     Public Sub AWrongPickCostsTenSecondsOrShowsTheAnswerWhenLessIsLeft()
         Dim q As Question = ShowQuestion()
         ' Decoys may all read as the answer; such a question is answered and the next one taken.
@@ -63,6 +96,10 @@ Public Class RuleTests
     Public Sub PictureFilesDecodePastTheirHeader()
         loadFile("list.txt")
         IO.Directory.CreateDirectory("mouseflashimages")
+        ' With no picture to show the window closes.
+        Using empty As New PicGrid
+            empty.ShowDialog()
+        End Using
         Dim png As New IO.MemoryStream
         Using b As New Bitmap(40, 30)
             Graphics.FromImage(b).Clear(Color.Blue)
