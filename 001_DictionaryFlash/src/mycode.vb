@@ -305,6 +305,7 @@ Module mycode
         Dim retlin As String = ""
         examplefile = "examples"
         If find = "" Then Return ""
+        find = LCase(find)
         If IO.File.Exists(examplefile) = False Then Return ""
         Dim found As Integer = 0
         Dim lasta As String = ""
@@ -318,7 +319,7 @@ Module mycode
 
             ' Both the line and find are lowercased. Exact mode tests only the most recent "A:"
             ' line.
-            If (InStr(LCase(tline), LCase(find)) > 0 And onlyexact = False) Or (InStr(LCase(lasta), LCase(find)) > 0 And onlyexact = True) Then
+            If (InStr(LCase(tline), find) > 0 And onlyexact = False) Or (InStr(LCase(lasta), find) > 0 And onlyexact = True) Then
                 lasta = RalnoVelGetItem(Replace(Replace(lasta, "A:", "eg:"), "\", ""), "#", 0)
                 If retlin = "" Then retlin = lasta
                 found = found + 1

@@ -37,6 +37,7 @@ Module gameflash
 
         exfile = "examples"
         If find = "" Then Return ""
+        find = LCase(find)
         If Not IO.File.Exists(exfile) Then Return newexample
         i = 0
         Dim line As String = ""
@@ -46,7 +47,7 @@ Module gameflash
             If leftstr(lin, 2) = "A:" Then line = lin
             ' Without onlyexact any line may match, but the text returned is always the most
             ' recent "A:" line. Both the file line and find are lowercased.
-            If (InStr(LCase(lin), LCase(find)) > 0 And Not onlyexact) Or (InStr(LCase(line), LCase(find)) > 0 And onlyexact) Then
+            If (InStr(LCase(lin), find) > 0 And Not onlyexact) Or (InStr(LCase(line), find) > 0 And onlyexact) Then
                 line = RalnoVelGetItemModule.RalnoVelGetItem(Replace(Replace(line, "A:", "eg:"), "\", ""), "#", 0)
                 If newexample = "" Then
                     newexample = line
