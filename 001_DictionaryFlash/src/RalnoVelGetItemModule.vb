@@ -109,7 +109,7 @@ Module RalnoVelGetItemModule
             c = 0
             For i = 0 To (lin.Length - 1)
                 Try
-                    If CType(lin.Chars(i), String) = ch Then
+                    If lin.Chars(i) = ch Then
                         c = c + 1
                     End If
                 Catch ex As Exception
@@ -129,7 +129,6 @@ Module RalnoVelGetItemModule
         Dim a2 As String = ln
         Dim returnval As String
         Dim ons As Integer
-        Dim ms As Integer = Len(A)
         If InStr(a2, A) > 0 Then
             ons = InStr(a2, A)
             returnval = Left$(a2, ons - 1)

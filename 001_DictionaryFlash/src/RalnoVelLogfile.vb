@@ -23,7 +23,7 @@ Module RalnoVelLogfile
 
         Sub RalnoVelLogfileMessage(ByVal Line As String, ByVal Importance As Integer)
             Try
-                Dim logfilename As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name.ToString
+                Dim logfilename As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
                 RalnoVelLogfileLasterror = Format(Now, "dd-MM-yy HH:mm:ss..,") & Line
                 ' Only Importance 10 shows a box, so settings writes (10) alert the user while
                 ' reads (9) only log.

@@ -69,7 +69,7 @@ Module RalnovelGetIniValuemodule
                     ln = sr.ReadLine
                     ' Only the text before the first "=" is the key. Copied lines are written
                     ' whole, so values containing "=" survive.
-                    lines = ln.Split(CType("=", Char))
+                    lines = ln.Split("="c)
                     If Left(lines(0), 2) <> "//" Then
                         If Trim(LCase$(lines(0))) = Trim(LCase$(keystr)) Then
                             ' An empty newval deletes the key instead of writing "key=".
@@ -204,7 +204,7 @@ Module RalnovelGetIniValuemodule
         Try
             Do While sr.Peek() >= 0
                 ln = sr.ReadLine
-                lines = ln.Split(CType("=", Char))
+                lines = ln.Split("="c)
                 If Left(lines(0), 2) <> "//" Then
                     If Trim(LCase$(lines(0))) = Trim(LCase$(Keystr)) Then
                         ' Only the text up to the next "=" is returned, so "Path=a=b" gives "a". A
@@ -310,8 +310,7 @@ Module RalnovelGetIniValuemodule
         Return RalnoVelGetItem(getinistrings(lin2, po), "=", 1)
     End Function
     Function getinistrings(ByVal lin2 As String, ByVal po As Integer) As String
-        Dim lin As String = lin2
-        Return RalnoVelGetItem(lin, ";", po)
+        Return RalnoVelGetItem(lin2, ";", po)
     End Function
     ''' <summary>
     ''' Returns the number of ";" separators, one less than the pair count. "a=1;b=2" gives 1, and a

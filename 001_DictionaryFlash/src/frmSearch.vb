@@ -51,7 +51,6 @@ Public Class frmSearch
         Dim k1 As Boolean
         Dim sub0, sub1, sub2 As String
         hits = 0
-        Dim array3(3) As String
         sub0 = ""
         sub1 = ""
         sub2 = ""
@@ -126,7 +125,6 @@ Public Class frmSearch
             sub2 = RalnoVelGetItem(mystr, "、", 2)
         End If
         hits = 0
-        Dim array3(3) As String
         Me.SuspendLayout()
         Dim objReader As New System.IO.StreamReader(filen, System.Text.Encoding.GetEncoding("EUC-JP"))
         Do While objReader.EndOfStream = False
@@ -184,7 +182,6 @@ Public Class frmSearch
             sub2 = RalnoVelGetItem(mystr, "、", 2)
         End If
         hits = 0
-        Dim array3(3) As String
         Me.SuspendLayout()
         temp = ""
         Dim objReader As New System.IO.StreamReader(filen, System.Text.Encoding.GetEncoding("EUC-JP"))
@@ -242,7 +239,6 @@ Public Class frmSearch
         Next
         mystr = LCase(searchfor)
         Dim hits As Integer
-        Dim array3(3) As String
         Dim temp As String
         temp = ""
         Dim objReader As New System.IO.StreamReader(searchfile, System.Text.Encoding.GetEncoding("EUC-JP"))
@@ -302,7 +298,6 @@ Public Class frmSearch
         If Not System.IO.File.Exists("kanjidic") Then kanjidone = True : Exit Sub
         mystr = TxtSearchFor.Text
         hits = 0
-        Dim array3(3) As String
         Dim temp, kname, nname, nmeaning, sub0, temp2, temp3, letter As String
         Dim objReader As New System.IO.StreamReader("kanjidic", System.Text.Encoding.GetEncoding("EUC-JP"))
         Do While objReader.EndOfStream = False
@@ -372,7 +367,6 @@ Public Class frmSearch
         If Not System.IO.File.Exists(filen) Then Exit Function
         mystr = LCase(TxtSearchFor.Text)
         hits = 0
-        Dim array3(3) As String
         Me.SuspendLayout()
         Dim objReader As New System.IO.StreamReader(filen, System.Text.Encoding.GetEncoding("EUC-JP"))
         Do While objReader.EndOfStream = False
@@ -645,12 +639,11 @@ Public Class frmSearch
     End Sub
 
     Private Sub BtnEgSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEgSearch.Click
-        Dim turtle As Integer
         If TxtSearchFor.Text = "" Then Exit Sub
         colorme()
         'example sentances search:
         LstResults.Items.Clear()
-        turtle = Esearch("examples")
+        Esearch("examples")
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick

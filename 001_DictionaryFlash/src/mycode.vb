@@ -21,9 +21,7 @@ Module mycode
     Public fontscale As Single = 3
     Public quizlength As Integer = 2
     Function engtrim(lin) As String
-        Dim x As String
-        x = RalnoVelGetItem(lin, "|", 0)
-        engtrim = Trim(x)
+        engtrim = Trim(RalnoVelGetItem(lin, "|", 0))
     End Function
 
     Public threadans As Integer = -1
@@ -208,18 +206,14 @@ Module mycode
         If i < 1 Then
             Return ""
         End If
-        Dim mys As Object = ""
-        mys = Microsoft.VisualBasic.Right(Lin, i)
-        Return mys
+        Return Microsoft.VisualBasic.Right(Lin, i)
     End Function
     Function leftstr(ByVal lin As String, ByVal i As Integer)
         ' Left and Right reject negative lengths, so anything below 1 returns "" instead.
         If i < 1 Then
             Return ""
         End If
-        Dim mys As Object = ""
-        mys = Microsoft.VisualBasic.Left(lin, i)
-        Return mys
+        Return Microsoft.VisualBasic.Left(lin, i)
     End Function
     Sub colorlabel(ByVal labelx)
         If labelx Is Nothing Then Exit Sub
