@@ -48,19 +48,19 @@ Public Class frmSearch
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
         mystr = LCase(TxtSearchFor.Text)
-        Dim k1 As Boolean
+        Dim multiword As Boolean
         Dim sub0, sub1, sub2 As String
         hits = 0
         sub0 = ""
         sub1 = ""
         sub2 = ""
         Me.SuspendLayout()
-        k1 = False
+        multiword = False
         ' A search text containing "、" is split into up to three parts that must appear in that
         ' order, judged by first occurrences. "cat、dog" matches "cat and dog" but not "dog and
         ' cat".
         If InStr(mystr, "、", CompareMethod.Binary) > 0 Then
-            k1 = True
+            multiword = True
             sub0 = RalnoVelGetItem(mystr, "、", 0)
             sub1 = RalnoVelGetItem(mystr, "、", 1)
             sub2 = RalnoVelGetItem(mystr, "、", 2)
@@ -72,7 +72,7 @@ Public Class frmSearch
             Dim pos0, pos1, pos2 As Integer
             sLine = objReader.ReadLine()
             thisresult = False
-            If k1 Then
+            If multiword Then
                 'Multiple Words?
                 thisresult = True
                 pos0 = InStr(LCase(sLine), sub0, CompareMethod.Binary)
@@ -112,14 +112,14 @@ Public Class frmSearch
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
         mystr = LCase(TxtSearchFor.Text)
-        Dim k1 As Boolean
+        Dim multiword As Boolean
         Dim sub0, sub1, sub2 As String
         sub0 = ""
         sub1 = ""
         sub2 = ""
-        k1 = False
+        multiword = False
         If InStr(mystr, "、", CompareMethod.Binary) > 0 Then
-            k1 = True
+            multiword = True
             sub0 = RalnoVelGetItem(mystr, "、", 0)
             sub1 = RalnoVelGetItem(mystr, "、", 1)
             sub2 = RalnoVelGetItem(mystr, "、", 2)
@@ -133,7 +133,7 @@ Public Class frmSearch
             Dim pos0, pos1, pos2 As Integer
             sLine = objReader.ReadLine()
             thisresult = False
-            If k1 Then
+            If multiword Then
                 'Multiple Words?
                 thisresult = True
                 pos0 = InStr(LCase(sLine), sub0, CompareMethod.Binary)
@@ -169,14 +169,14 @@ Public Class frmSearch
         If Not System.IO.File.Exists(filen) Then Exit Function
         Dim mystr As String
         mystr = LCase(TxtSearchFor.Text)
-        Dim k1 As Boolean
+        Dim multiword As Boolean
         Dim temp, sub0, sub1, sub2 As String
         sub0 = ""
         sub1 = ""
         sub2 = ""
-        k1 = False
+        multiword = False
         If InStr(mystr, "、", CompareMethod.Binary) > 0 Then
-            k1 = True
+            multiword = True
             sub0 = RalnoVelGetItem(mystr, "、", 0)
             sub1 = RalnoVelGetItem(mystr, "、", 1)
             sub2 = RalnoVelGetItem(mystr, "、", 2)
@@ -194,7 +194,7 @@ Public Class frmSearch
             ' and btnClipBoard use that tag to tell example rows from dictionary rows.
             If leftstr(sLine, 2) = "A:" Then temp = sLine
             thisresult = False
-            If k1 Then
+            If multiword Then
                 'Multiple Words?
                 thisresult = True
                 pos0 = InStr(LCase(sLine), sub0, CompareMethod.Binary)
@@ -667,7 +667,7 @@ Public Class frmSearch
     ''' arrays and the done flags that Timer1 reads. A new selection restarts them with its own
     ''' search text.
     ''' </summary>
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstResults.SelectedIndexChanged
+    Private Sub LstResults_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstResults.SelectedIndexChanged
         'Abort the two threaded examples and ksearch iff they are still going. If they finish in time, other wise they'll be aborted. (all results will show)
         If Thread2 IsNot Nothing Then
             Try
