@@ -80,7 +80,7 @@ Public Class FrmScore
                 str += " "
             End If
 
-            str = str + leftstr(CStr(i - 20) & "    ", 3) + ":"
+            str = str + leftstr(i - 20 & "    ", 3) + ":"
             If datalist(i) > 0 Then
                 str += "|"
             End If

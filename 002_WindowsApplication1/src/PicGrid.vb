@@ -293,20 +293,20 @@ Public Class PicGrid
                         ' encl 1, or any value without a branch below, leaves the colour
                         ' unchanged.
                         If encl = 0 Then
-                            mycol = Color.FromArgb(CInt(mycol.G), CInt(mycol.G), CInt(mycol.G))
+                            mycol = Color.FromArgb(mycol.G, mycol.G, mycol.G)
 
                         End If
                         If encl = 2 Then
-                            mycol = Color.FromArgb(CInt((CSng(mycol.G) + CSng(mycol.R)) / 2), CInt(mycol.G), CInt((CSng(mycol.G) + CSng(mycol.B)) / 2))
+                            mycol = Color.FromArgb(CInt((CSng(mycol.G) + CSng(mycol.R)) / 2), mycol.G, CInt((CSng(mycol.G) + CSng(mycol.B)) / 2))
                         End If
                         If encl = 3 Then
-                            mycol = Color.FromArgb(CInt(mycol.B), CInt(mycol.G), CInt(mycol.R))
+                            mycol = Color.FromArgb(mycol.B, mycol.G, mycol.R)
                         End If
                         If encl = 4 Then
-                            mycol = Color.FromArgb(CInt((CSng(mycol.G) + CSng(mycol.B)) / 2), CInt(mycol.G), CInt((CSng(mycol.G) + CSng(mycol.R)) / 2))
+                            mycol = Color.FromArgb(CInt((CSng(mycol.G) + CSng(mycol.B)) / 2), mycol.G, CInt((CSng(mycol.G) + CSng(mycol.R)) / 2))
                         End If
                         If encl = 5 Then
-                            mycol = Color.FromArgb(CInt(mycol.B), CInt(mycol.R), CInt(mycol.G))
+                            mycol = Color.FromArgb(mycol.B, mycol.R, mycol.G)
                         End If
                         If encl = 7 Then
                             mycol = Color.FromArgb(threshold2(mycol.R), threshold2(mycol.G), threshold2(mycol.B))

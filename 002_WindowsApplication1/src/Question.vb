@@ -61,7 +61,6 @@ Public Class Question
         selectedbutton = -1
         Me.SuspendLayout()
 
-        Dim tmpstr As String
         Dim it As Integer
         Dim i, icase As Integer
         Dim exit1 As Boolean
@@ -213,8 +212,7 @@ Public Class Question
             ' one time in three the sentence is shown with the clue marked and 5 seconds added.
             tmp = leftstr(RalnoVelGetItem(DataEg(it), vbTab, 0), 38)
             If InStr(tmp, LblQuestion.Text) > 0 And Int(Rnd() * 3) = 1 Then
-                tmpstr = LblQuestion.Text
-                LblQuestion.Text = Replace(tmp, LblQuestion.Text, "<<" & tmpstr & ">>")
+                LblQuestion.Text = Replace(tmp, LblQuestion.Text, "<<" & LblQuestion.Text & ">>")
                 LblTime.Text = CInt(LblTime.Text + 5)
                 LblQuestion.ForeColor = Color.White
                 LblQuestion.BringToFront()
@@ -270,7 +268,7 @@ Public Class Question
             Thread1.Start()
         End If
 
-        Me.Text = "GameFlash! Score:" & CStr(myscore) & "... " & CStr(myquestions) & " to go... WordScore:" & gameflash.DataScore(answernum)
+        Me.Text = "GameFlash! Score:" & myscore & "... " & myquestions & " to go... WordScore:" & gameflash.DataScore(answernum)
     End Sub
 
     Private Function findbadanswer(ByVal lin As String)

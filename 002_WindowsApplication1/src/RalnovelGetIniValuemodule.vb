@@ -294,7 +294,6 @@ Module RalnovelGetIniValuemodule
     ''' </summary>
     Public Function getinistring(ByVal lin2 As String, ByVal var As String, Optional ByVal defaultval As String = "") As String
         Dim lin As String
-        Dim var2 As String
         Dim po As Integer
 
         lin = lin2
@@ -310,9 +309,7 @@ Module RalnovelGetIniValuemodule
         lin = Replace(lin, "=", ";")
 
         po = RalnoVelGetItemModule.RalnovelCountItems(Left(";" & lin, InStr(";" & LCase(lin2), ";" & LCase(var) & "=")), ";") - 1
-        var2 = RalnoVelGetItemModule.RalnoVelGetItem(lin, ";", po + 1)
-
-        Return var2
+        Return RalnoVelGetItemModule.RalnoVelGetItem(lin, ";", po + 1)
     End Function
     ''' <summary>
     ''' Replaces the value of var and keeps the stored spelling of the key, or appends var=newval
@@ -357,35 +354,19 @@ Module RalnovelGetIniValuemodule
     End Function
 
     Public Function getinistringvar(ByVal lin2 As String, ByVal po As Integer) As String
-        Dim var As String
-
-        var = RalnoVelGetItemModule.RalnoVelGetItem(getinistrings(lin2, po), "=", 0)
-
-        Return var
+        Return RalnoVelGetItemModule.RalnoVelGetItem(getinistrings(lin2, po), "=", 0)
     End Function
 
     Public Function getinistringval(ByVal lin2 As String, ByVal po As Integer) As String
-        Dim var As String
-
-        var = RalnoVelGetItemModule.RalnoVelGetItem(getinistrings(lin2, po), "=", 1)
-
-        Return var
+        Return RalnoVelGetItemModule.RalnoVelGetItem(getinistrings(lin2, po), "=", 1)
     End Function
 
     Public Function getinistrings(ByVal lin2 As String, ByVal po As Integer) As String
-        Dim var As String
-
-        var = RalnoVelGetItemModule.RalnoVelGetItem(lin2, ";", po)
-
-        Return var
+        Return RalnoVelGetItemModule.RalnoVelGetItem(lin2, ";", po)
     End Function
 
     Public Function countinistrings(ByVal lin As String) As Integer
-        Dim i As Integer
-
-        i = RalnoVelGetItemModule.RalnovelCountItems(lin, ";")
-
-        Return i
+        Return RalnoVelGetItemModule.RalnovelCountItems(lin, ";")
     End Function
 
 End Module
