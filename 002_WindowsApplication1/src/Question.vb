@@ -357,7 +357,7 @@ Public Class Question
         gameflash.qformy = Me.Location.Y
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Question_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
 
         If Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None Then
@@ -442,27 +442,27 @@ Public Class Question
         answered(Button2.Text, Button2)
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         answered(Button5.Text, Button5)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         answered(Button6.Text, Button6)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         answered(Button8.Text, Button8)
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         answered(Button7.Text, Button7)
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         answered(Button4.Text, Button4)
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         answered(Button3.Text, Button3)
     End Sub
     Private Sub ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -470,7 +470,7 @@ Public Class Question
     End Sub
 
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmrCountDown.Tick
+    Private Sub TmrCountDown_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmrCountDown.Tick
         ttick = ttick + 1
         If Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None Then
             Dim pt1 As Point

@@ -41,9 +41,9 @@ Module gameflash
         If Not IO.File.Exists(exfile) Then Return newexample
         i = 0
         Dim line As String = ""
-        Dim sw4 As New IO.StreamReader(exfile, System.Text.Encoding.GetEncoding("EUC-JP"))
-        Do While Not sw4.EndOfStream And i < 100
-            Dim lin As String = sw4.ReadLine()
+        Dim fileReader As New IO.StreamReader(exfile, System.Text.Encoding.GetEncoding("EUC-JP"))
+        Do While Not fileReader.EndOfStream And i < 100
+            Dim lin As String = fileReader.ReadLine()
             If leftstr(lin, 2) = "A:" Then line = lin
             ' Without onlyexact any line may match, but the text returned is always the most
             ' recent "A:" line. Both the file line and find are lowercased.
@@ -55,13 +55,13 @@ Module gameflash
                 i += 1
                 If findnum = i Then
                     newexample = line
-                    sw4.Close()
+                    fileReader.Close()
                     Return newexample
                 End If
 
             End If
         Loop
-        sw4.Close()
+        fileReader.Close()
         If findnum < 0 Then
             newexample = i
         Else
@@ -122,15 +122,15 @@ Module gameflash
         Dim mymode = "quiz"
         Dim myfile = ""
 
-        Dim invalue() As String = System.Environment.GetCommandLineArgs()
+        Dim args() As String = System.Environment.GetCommandLineArgs()
 
-        If invalue IsNot Nothing Then
+        If args IsNot Nothing Then
             Try
                 ' Element 0 is the program path. With only a file argument, reading element 2
                 ' throws, the Catch swallows it, and the mode stays "quiz" while the file is kept.
-                If invalue.GetUpperBound(0) > 0 Then
-                    myfile = invalue(1)
-                    mymode = invalue(2)
+                If args.GetUpperBound(0) > 0 Then
+                    myfile = args(1)
+                    mymode = args(2)
                 End If
             Catch ex As Exception
             End Try
@@ -150,8 +150,8 @@ Module gameflash
                 Dim FrmPic As New PicGrid
                 FrmPic.ShowDialog()
             Case "riflerange"
-                Dim FrmPic As New RifleRange
-                FrmPic.ShowDialog()
+                Dim FrmRifle As New RifleRange
+                FrmRifle.ShowDialog()
             Case Else
                 For looped = 1 To 4
                     Dim Question As New Question(25, -1)
@@ -223,24 +223,24 @@ Module gameflash
         If wordfile = "" Then
             wordfile = filen
         End If
-        Dim sw As New IO.StreamReader(filen)
-        Do While sw.Peek() >= 0
-            Dim retestkline As String = Trim(sw.ReadLine)
+        Dim fileReader As New IO.StreamReader(filen)
+        Do While fileReader.Peek() >= 0
+            Dim retestkline As String = Trim(fileReader.ReadLine)
             If Len(retestkline) > 0 And leftstr(retestkline, 1) <> "'" Then
                 Dim retestKanji As String = Trim(RalnoVelGetItemModule.RalnoVelGetItem(retestkline, "(", 0))
-                Dim retestHanzi As String = Trim(RalnoVelGetItemModule.ncoregetbetween(retestkline, "(", ")"))
+                Dim retestKana As String = Trim(RalnoVelGetItemModule.ncoregetbetween(retestkline, "(", ")"))
                 Dim retesteng As String = Trim(RalnoVelGetItemModule.RalnoVelGetItem(retestkline, ":", 2)) + Trim(RalnoVelGetItemModule.RalnoVelGetItem(retestkline, ":", 3))
                 ' With no colon on the entry line, the meaning is read from the next line and its
                 ' "Meaning:" label is removed.
                 If InStr(retestkline, ":") = 0 Then
-                    retestkline = sw.ReadLine
+                    retestkline = fileReader.ReadLine
                     retesteng = Trim(Replace(Replace(retestkline, "Meaning:", ""), ":", ""))
                 End If
                 Dim newquestion As Boolean = True
                 For myd = 0 To MaxData
                     ' An entry counts as a duplicate when both word and reading match; downgrade
                     ' then takes 5 off its score.
-                    If DataK(myd) = retestKanji And DataH(myd) = retestHanzi Then
+                    If DataK(myd) = retestKanji And DataH(myd) = retestKana Then
                         newquestion = False
                         If downgrade Then
                             DataScore(myd) = DataScore(myd) - 5
@@ -250,36 +250,36 @@ Module gameflash
                 If newquestion = True Then
                     MaxData = MaxData + 1
                     DataK(MaxData) = retestKanji
-                    DataH(MaxData) = retestHanzi
+                    DataH(MaxData) = retestKana
                     DataE(MaxData) = leftstr(retesteng, 60)
                     If import = True Then
                         Dim WriteTo As New IO.StreamWriter(wordfile, True, WordEncoding)
-                        Dim wfline As String = retestKanji + " (" + Trim(retestHanzi) + ")" + " :: " + Trim(retesteng)
+                        Dim wfline As String = retestKanji + " (" + Trim(retestKana) + ")" + " :: " + Trim(retesteng)
                         WriteTo.WriteLine(wfline)
                         WriteTo.Close()
                     End If
                 End If
             End If
         Loop
-        If filen = wordfile Then WordEncoding = sw.CurrentEncoding
-        sw.Close()
-        Dim openfile = filen + ".scores"
+        If filen = wordfile Then WordEncoding = fileReader.CurrentEncoding
+        fileReader.Close()
+        Dim scorefile = filen + ".scores"
         ' A .bak only survives when savescores stopped before deleting it, so it takes precedence
         ' over the .scores file.
         If System.IO.File.Exists(filen + ".scores.bak") Then
-            openfile = filen + ".scores.bak"
+            scorefile = filen + ".scores.bak"
             MsgBox("Recovering Backup Scores")
         End If
-        If Dir(openfile) <> "" Then
-            sw = New IO.StreamReader(openfile)
+        If Dir(scorefile) <> "" Then
+            fileReader = New IO.StreamReader(scorefile)
             Dim newscore As Boolean = False
-            Do While sw.Peek() >= 0
-                Dim retestscore = sw.ReadLine
+            Do While fileReader.Peek() >= 0
+                Dim retestscore = fileReader.ReadLine
                 If Not newscore Then
-                    Dim line1 = RalnoVelGetItemModule.RalnoVelGetItem(retestscore, "\", 0)
+                    Dim scoreKanji = RalnoVelGetItemModule.RalnoVelGetItem(retestscore, "\", 0)
 
                     For myd = 0 To MaxData
-                        If Trim(DataK(myd)) = Trim(line1) Then
+                        If Trim(DataK(myd)) = Trim(scoreKanji) Then
                             DataScore(myd) = Val(RalnoVelGetItemModule.RalnoVelGetItem(retestscore, "\", 1))
                             DataEg(myd) = leftstr(RalnoVelGetItemModule.RalnoVelGetItem(RalnoVelGetItemModule.RalnoVelGetItem(retestscore, "\", 2), Chr(9), 0), 60)
                             DataEgCount(myd) = Val(RalnoVelGetItemModule.RalnoVelGetItem(retestscore, "\", 3))
@@ -290,7 +290,7 @@ Module gameflash
                     Next
                 End If
             Loop
-            sw.Close()
+            fileReader.Close()
 
         End If
 
