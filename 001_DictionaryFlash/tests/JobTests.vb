@@ -1,9 +1,9 @@
-''' <summary>One test for each job of the Search window, D1 to D11.</summary>
+''' <summary>One test for each job of the Search window.</summary>
 Public Class JobTests
     Inherits Fixture
 
     <Fact>
-    Public Sub D1_StartReadsSettingsAndRecoveredScoresAndExitSavesThem()
+    Public Sub StartReadsSettingsAndRecoveredScoresAndExitSavesThem()
         IO.File.WriteAllLines("MouseFlash.ini", {"Language=3", "nothreads=0"})
         WriteList("list.txt", "猫 (ねこ) :: cat", "犬 (いぬ) :: dog")
         IO.File.WriteAllLines("list.txt.scores", {"猫\9\\0"}, Text.Encoding.Unicode)
@@ -29,7 +29,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D2_SmartSearchRanksImportantRowsFirstFallsBackToEdictAndSelectsTheFirstRow()
+    Public Sub SmartSearchRanksImportantRowsFirstFallsBackToEdictAndSelectsTheFirstRow()
         Dim f As frmSearch = OpenSearch("ねこ")
         Click(f.BtnSmartSearch)
         Assert.True(Pump(Function() f.LstResults.SelectedIndex = 0))
@@ -56,7 +56,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D3_FullSearchReadsEdictAndKanjidic()
+    Public Sub FullSearchReadsEdictAndKanjidic()
         IO.File.Delete("edict_sub")
         Dim f As frmSearch = OpenSearch("いぬ")
         Click(f.BtnFullSearch)
@@ -68,14 +68,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D4_EgSearchListsExampleSentences()
+    Public Sub EgSearchListsExampleSentences()
         Dim f As frmSearch = OpenSearch("猫")
         Click(f.BtnEgSearch)
         Assert.Equal({"** #eg: 猫が好きです。" & vbTab & "I like cats.#ID=1_2"}, Rows(f))
     End Sub
 
     <Fact>
-    Public Sub D5_NameSearchReadsEnamdictAndStopsAtAThousandRows()
+    Public Sub NameSearchReadsEnamdictAndStopsAtAThousandRows()
         IO.Directory.CreateDirectory("c:")
         WriteEuc("c:/enamdict", Enumerable.Range(1, 1005).Select(Function(i) "根子" & i & " [ねこ] /(s) Neko/").ToArray())
         ' Under Mono's path mapping, File.Exists looks for the literal name while reading follows the
@@ -88,7 +88,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D6_SelectedRowShowsWordKanjiAndExamplesWithTheWordInRed()
+    Public Sub SelectedRowShowsWordKanjiAndExamplesWithTheWordInRed()
         For Each threads As Integer In {1, 0}
             nothreads = threads
             Dim f As frmSearch = OpenSearch("ねこ")
@@ -114,7 +114,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D7_AddToWordlistSavesTheNewWordAndDowngradesAWordAlreadyThere()
+    Public Sub AddToWordlistSavesTheNewWordAndDowngradesAWordAlreadyThere()
         WriteList("list.txt", "猫 (ねこ) :: cat", "犬 (いぬ) :: dog")
         loadFile("list.txt")
         Dim f As frmSearch = OpenSearch("ねこ")
@@ -148,7 +148,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D8_CopyAndShowGiveTheSelectedRowsParts()
+    Public Sub CopyAndShowGiveTheSelectedRowsParts()
         Dim f As frmSearch = OpenSearch("ねこ")
         Click(f.BtnFullSearch)
         SelectRow(f, "** 猫")
@@ -160,7 +160,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D9_AlwaysOnTopToggles()
+    Public Sub AlwaysOnTopToggles()
         Dim f As frmSearch = OpenSearch("")
         Click(f.btnOnTop)
         Assert.True(f.TopMost)
@@ -171,7 +171,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D10_ShortClipboardTextIsSearchedByItself()
+    Public Sub ShortClipboardTextIsSearchedByItself()
         Clipboard.SetText("start")
         Dim f As frmSearch = OpenSearch("")
         Clipboard.SetText("いぬ")
@@ -186,7 +186,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub D11_EnglishModeSearchesMeaningsWithoutKanjidic()
+    Public Sub EnglishModeSearchesMeaningsWithoutKanjidic()
         mylanguage = 3
         Dim f As frmSearch = OpenSearch("cat")
         Click(f.BtnSmartSearch)

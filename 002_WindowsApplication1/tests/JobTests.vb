@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 
-''' <summary>One test for each job of GameFlash, G1 to G6.</summary>
+''' <summary>One test for each job of GameFlash.</summary>
 Public Class JobTests
     Inherits Fixture
 
@@ -12,7 +12,7 @@ Public Class JobTests
     Private ReadOnly MainList As String = Environment.GetCommandLineArgs()(1)
 
     <Fact>
-    Public Sub G1_StartLoadsListAndRecoveredScoresWithinBoundsAndExitSavesThem()
+    Public Sub StartLoadsListAndRecoveredScoresWithinBoundsAndExitSavesThem()
         IO.File.WriteAllLines("MouseFlash.ini", {"QFormX=7", "QFormY=8", "Language=2"})
         WriteList(MainList, Words)
         IO.File.WriteAllLines(MainList & ".scores", {"猫\1\\0"}, Text.Encoding.Unicode)
@@ -36,7 +36,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub G2_QuizPlaysFourFinishedRoundsOfTwentyFiveQuestions()
+    Public Sub QuizPlaysFourFinishedRoundsOfTwentyFiveQuestions()
         WriteList(MainList, Words)
         Dim rounds As New List(Of String)
         OnTick(Function()
@@ -55,7 +55,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub G3_ScoreWindowShowsTheRoundMissedWordsAndTheWholeListUntilOk()
+    Public Sub ScoreWindowShowsTheRoundMissedWordsAndTheWholeListUntilOk()
         loadFile("list.txt")
         DataScore(0) = 12 : DataScore(1) = -12
         questions = 2 : Score = 40 : answers = "?? 犬 (いぬ) : dog" & vbCrLf
@@ -73,7 +73,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub G4_PicturesAreScrambledAndRevealedATileAQuiz()
+    Public Sub PicturesAreScrambledAndRevealedATileAQuiz()
         loadFile("list.txt")
         IO.Directory.CreateDirectory("mouseflashimages")
         Using b As New Bitmap(64, 48)
@@ -109,7 +109,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub G5_RifleRangeScoresHitsAndMissesOnMovingTargets()
+    Public Sub RifleRangeScoresHitsAndMissesOnMovingTargets()
         loadFile("list.txt")
         Dim r As New RifleRange
         r.Show()
@@ -142,7 +142,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub G6_LanguagesTwoAndThreeLeaveOneWordTypeOut()
+    Public Sub LanguagesTwoAndThreeLeaveOneWordTypeOut()
         loadFile("list.txt")
         For Each language As Integer In {2, 3}
             mylanguage = language
